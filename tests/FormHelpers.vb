@@ -14,6 +14,35 @@ Module FormHelpers
         Return Form
     End Function
 
+    ' Shows the form on the folder with the filter, and fills its list with the Update button.
+    Function ShowFormWithList(ByVal folder As String, ByVal filter As Integer) As frmMain
+        Settings.SelectedFolder = folder
+        Settings.LengthFilter = filter
+        Dim Form As frmMain = ShowForm()
+        Form.btnUpdate.PerformClick()
+        WaitFor(Function() Form.btnUpdate.Enabled)
+        Return Form
+    End Function
+
+    ' Answers the next modal dialog that opens, from a Windows Forms timer, as a person would.
+    Sub AnswerDialog(ByVal answer As Action(Of Form))
+        Dim DialogTimer As New Timer() With {.Interval = 100}
+        AddHandler DialogTimer.Tick,
+            Sub()
+                Dim Dialog As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(OpenForm) OpenForm.Modal)
+                If Dialog IsNot Nothing Then
+                    DialogTimer.Stop()
+                    answer(Dialog)
+                End If
+            End Sub
+        DialogTimer.Start()
+    End Sub
+
+    ' Raises a protected event method of a control, as Windows Forms does for a key press or a mouse click.
+    Sub Raise(ByVal target As Control, ByVal method As String, ByVal e As EventArgs)
+        GetType(Control).GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {e})
+    End Sub
+
     ' Pumps the form's messages until the condition holds, as the program's message loop would.
     Sub WaitFor(ByVal condition As Func(Of Boolean))
         Dim Deadline As Date = Date.Now.AddSeconds(30)
