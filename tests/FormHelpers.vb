@@ -24,18 +24,27 @@ Module FormHelpers
         Return Form
     End Function
 
-    ' Answers the next modal dialog that opens, from a Windows Forms timer, as a person would.
-    Sub AnswerDialog(ByVal answer As Action(Of Form))
+    ' Answers the modal dialogs that open next, one answer each in turn, from a Windows Forms timer, as a person would.
+    Sub AnswerDialogs(ByVal ParamArray answers As Action(Of Form)())
+        Dim Pending As New Queue(Of Action(Of Form))(answers)
         Dim DialogTimer As New Timer() With {.Interval = 100}
         AddHandler DialogTimer.Tick,
             Sub()
-                Dim Dialog As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(OpenForm) OpenForm.Modal)
+                Dim Dialog As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(OpenForm) OpenForm.Modal AndAlso OpenForm.Visible)
                 If Dialog IsNot Nothing Then
-                    DialogTimer.Stop()
-                    answer(Dialog)
+                    If Pending.Count = 1 Then DialogTimer.Stop()
+                    Pending.Dequeue()(Dialog)
                 End If
             End Sub
         DialogTimer.Start()
+    End Sub
+
+    ' Types the text into the dialog's text box, if it has one, and presses the button.
+    Sub Answer(ByVal dialog As Form, ByVal text As String, ByVal button As String)
+        For Each TextField As TextBox In dialog.Controls.OfType(Of TextBox)()
+            TextField.Text = text
+        Next
+        dialog.Controls.OfType(Of Button)().First(Function(DialogButton) DialogButton.Text = button).PerformClick()
     End Sub
 
     ' Raises a protected event method of a control, as Windows Forms does for a key press or a mouse click.

@@ -101,7 +101,7 @@ Public Class ListTests
     Public Sub ExportOfAnEmptyListSaysSo()
         Dim Message As String = Nothing
         Using Form As frmMain = ShowForm()
-            AnswerDialog(Sub(Box)
+            AnswerDialogs(Sub(Box)
                              Message = CStr(Box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Box))
                              Box.Close()
                          End Sub)
