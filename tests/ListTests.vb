@@ -54,27 +54,18 @@ Public Class ListTests
     End Sub
 
     <Fact>
-    Public Sub OpenLocationSelectsTheOneSelectedPathInExplorer()
-        Using Form As frmMain = ShowFormWithList(Folder, LongFile.Length)
-            Form.lvFilePaths.Items(0).Selected = True
-            Form.btnOpenLocation.PerformClick()
-            WaitFor(Function() IO.File.Exists(ExplorerLog))
-            Raise(Form.lvFilePaths, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0))
-            WaitFor(Function() IO.File.ReadAllLines(ExplorerLog).Length = 2)
-
-            Assert.Equal({"/select, " & LongFile, "/select, " & LongFile}, IO.File.ReadAllLines(ExplorerLog))
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub OpenLocationWithTwoRowsSelectedOpensNothing()
-        Using Form As frmMain = ShowFormWithList(Folder, 0)
+    Public Sub OpenLocationSelectsThePathInExplorerOnlyWithOneRowSelected()
+        Using Form As frmMain = ShowFormWithList(Folder, SubFolder.Length)
             Form.lvFilePaths.Items(0).Selected = True
             Form.lvFilePaths.Items(1).Selected = True
             Form.btnOpenLocation.PerformClick()
-            Threading.Thread.Sleep(1000)
+            Form.lvFilePaths.Items(0).Selected = False
+            Dim Selected As String = Form.lvFilePaths.Items(1).SubItems(1).Text
+            Form.btnOpenLocation.PerformClick()
+            Raise(Form.lvFilePaths, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0))
+            WaitFor(Function() IO.File.Exists(ExplorerLog) AndAlso IO.File.ReadAllLines(ExplorerLog).Length >= 2)
 
-            Assert.False(IO.File.Exists(ExplorerLog))
+            Assert.Equal({"/select, " & Selected, "/select, " & Selected}, IO.File.ReadAllLines(ExplorerLog))
         End Using
     End Sub
 
