@@ -10,7 +10,6 @@ Public Class AutoUpdateTests
         IO.File.Delete(ProgramFolder & "Auto Update.exe")
 
         Using Form As frmMain = ShowForm()
-
             Assert.True(Form.Visible)
             Assert.False(IO.File.Exists(ProgramFolder & "Auto Update.exe"))
         End Using

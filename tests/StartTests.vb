@@ -9,7 +9,6 @@ Public Class StartTests
         Settings.SelectedFolder = Folder
 
         Using Form As frmMain = ShowForm()
-
             Assert.Equal(New Size(900, 500), Form.Size)
             Assert.Equal(New Point(40, 30), Form.Location)
             Assert.Equal("File Count: 0", Form.lblFileCount.Text)
@@ -25,7 +24,6 @@ Public Class StartTests
         Settings.SelectedFolder = Folder
 
         Using Form As frmMain = ShowForm()
-
             Assert.Equal("Currently Checking: " & Application.StartupPath, Form.lblCurrentFolder.Text)
         End Using
     End Sub
