@@ -172,7 +172,7 @@ Public Class frmMain
         Dim StreamIn = CmdProcess.StandardInput
         Dim StreamOut = CmdProcess.StandardOutput
 
-        StreamIn.WriteLine("DIR " & Chr(34) & SelectedFolder.Replace(Chr(34), "") & Chr(34) & " /S /B /O G")
+        StreamIn.WriteLine("DIR " & Chr(34) & SelectedFolder.Replace(Chr(34), "") & Chr(34) & " /S /B /OG")
         StreamIn.WriteLine("exit")
 
         CmdProcess.Close()
@@ -258,6 +258,7 @@ Public Class frmMain
                 OpenPathLocation.StartInfo.FileName = "explorer.exe"
                 OpenPathLocation.StartInfo.Arguments = "/select, " & Chr(34) & PathToOpen & Chr(34)
                 OpenPathLocation.Start()
+                OpenPathLocation.Close()
             Next
         End If
     End Sub
@@ -270,6 +271,7 @@ Public Class frmMain
                 OpenPathLocation.StartInfo.FileName = "explorer.exe"
                 OpenPathLocation.StartInfo.Arguments = "/select, " & Chr(34) & PathToOpen & Chr(34)
                 OpenPathLocation.Start()
+                OpenPathLocation.Close()
             Next
         End If
     End Sub
@@ -280,7 +282,7 @@ Public Class frmMain
 
     Private Sub btnFilter_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnFilter.Click
         Dim strFilter As String = ""
-        While Not IsNumeric(strFilter) Or strFilter.Contains(".") Or Len(strFilter) = 0 Or Len(strFilter) > 3
+        While Not IsNumeric(strFilter) Or strFilter.Contains(".") Or Len(strFilter) = 0 Or Len(strFilter) > 3 Or Not Integer.TryParse(strFilter, Nothing)
             strFilter = InputBox("Enter a minimum file length to search for (Must be an integer - 999 max)", "Filter", "0")
         End While
 
@@ -374,8 +376,8 @@ Public Class frmMain
 #Region "Form Closing"
 
     Private Sub frmMain_Closing(ByVal sender As Object, ByVal e As CancelEventArgs) Handles Me.Closing
-        My.Settings.frmSize = Me.Size
-        My.Settings.frmLocation = Me.Location
+        My.Settings.frmSize = If(Me.WindowState = FormWindowState.Minimized, Me.RestoreBounds.Size, Me.Size)
+        My.Settings.frmLocation = If(Me.WindowState = FormWindowState.Minimized, Me.RestoreBounds.Location, Me.Location)
         My.Settings.Save()
     End Sub
 
