@@ -143,15 +143,15 @@ Public Class frmMain
         btnUpdate.Update()
 
         UpdateThreadRunning = True
-        UpdateThread = New Threading.Thread(AddressOf InvokePermissions)
+        UpdateThread = New Threading.Thread(AddressOf InvokeUpdateList)
         UpdateThread.IsBackground = True
         UpdateThread.Priority = Threading.ThreadPriority.Normal
         UpdateThread.Start()
     End Sub
 
-    Private Sub InvokePermissions()
+    Private Sub InvokeUpdateList()
         If btnUpdate.InvokeRequired Then
-            btnUpdate.Invoke(New MethodInvoker(AddressOf InvokePermissions))
+            btnUpdate.Invoke(New MethodInvoker(AddressOf InvokeUpdateList))
             Exit Sub
         Else
             Call UpdateList()
@@ -321,15 +321,15 @@ Public Class frmMain
         btnExport.Update()
 
         ExportThreadRunning = True
-        ExportThread = New Threading.Thread(AddressOf InvokeExportPermissions)
+        ExportThread = New Threading.Thread(AddressOf InvokeExportList)
         ExportThread.IsBackground = True
         ExportThread.Priority = Threading.ThreadPriority.Normal
         ExportThread.Start()
     End Sub
 
-    Private Sub InvokeExportPermissions()
+    Private Sub InvokeExportList()
         If btnExport.InvokeRequired Then
-            btnExport.Invoke(New MethodInvoker(AddressOf InvokeExportPermissions))
+            btnExport.Invoke(New MethodInvoker(AddressOf InvokeExportList))
             Exit Sub
         Else
             Call ExportList()
