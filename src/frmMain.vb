@@ -172,7 +172,7 @@ Public Class frmMain
         Dim StreamIn = CmdProcess.StandardInput
         Dim StreamOut = CmdProcess.StandardOutput
 
-        StreamIn.WriteLine("DIR " & Chr(34) & SelectedFolder.Replace(Chr(34), "") & Chr(34) & " /S /B /OG")
+        StreamIn.WriteLine("DIR " & ControlChars.Quote & SelectedFolder.Replace(ControlChars.Quote, "") & ControlChars.Quote & " /S /B /OG")
         StreamIn.WriteLine("exit")
 
         CmdProcess.Close()
@@ -256,7 +256,7 @@ Public Class frmMain
                 Dim PathToOpen As String = lvFilePaths.Items(itm.Index).SubItems(1).Text
                 Dim OpenPathLocation As Process = New Process()
                 OpenPathLocation.StartInfo.FileName = "explorer.exe"
-                OpenPathLocation.StartInfo.Arguments = "/select, " & Chr(34) & PathToOpen & Chr(34)
+                OpenPathLocation.StartInfo.Arguments = "/select, " & ControlChars.Quote & PathToOpen & ControlChars.Quote
                 OpenPathLocation.Start()
                 OpenPathLocation.Close()
             Next
@@ -269,7 +269,7 @@ Public Class frmMain
                 Dim PathToOpen As String = lvFilePaths.Items(itm.Index).SubItems(1).Text
                 Dim OpenPathLocation As Process = New Process()
                 OpenPathLocation.StartInfo.FileName = "explorer.exe"
-                OpenPathLocation.StartInfo.Arguments = "/select, " & Chr(34) & PathToOpen & Chr(34)
+                OpenPathLocation.StartInfo.Arguments = "/select, " & ControlChars.Quote & PathToOpen & ControlChars.Quote
                 OpenPathLocation.Start()
                 OpenPathLocation.Close()
             Next
@@ -347,10 +347,10 @@ Public Class frmMain
             TextToWrite.Append(StringFormatted)
 
             For Each itemRow As ListViewItem In lvFilePaths.Items
-                LengthString = lvFilePaths.Items(itemRow.Index).SubItems(0).Text.ToString
-                PathString = lvFilePaths.Items(itemRow.Index).SubItems(1).Text.ToString
+                LengthString = lvFilePaths.Items(itemRow.Index).SubItems(0).Text
+                PathString = lvFilePaths.Items(itemRow.Index).SubItems(1).Text
 
-                StringFormatted = String.Format("{0},{1},{2}", Chr(34) & LengthString & Chr(34), Chr(34) & PathString & Chr(34), Environment.NewLine)
+                StringFormatted = String.Format("{0},{1},{2}", ControlChars.Quote & LengthString & ControlChars.Quote, ControlChars.Quote & PathString & ControlChars.Quote, Environment.NewLine)
                 TextToWrite.Append(StringFormatted)
             Next
 
@@ -358,7 +358,7 @@ Public Class frmMain
 
             Dim OpenPathLocation As Process = New Process()
             OpenPathLocation.StartInfo.FileName = "explorer.exe"
-            OpenPathLocation.StartInfo.Arguments = Chr(34) & strFileLocation & "\Export.csv" & Chr(34)
+            OpenPathLocation.StartInfo.Arguments = ControlChars.Quote & strFileLocation & "\Export.csv" & ControlChars.Quote
             OpenPathLocation.Start()
         Else
             MsgBox("No data to be exported.")
