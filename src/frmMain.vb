@@ -282,7 +282,7 @@ Public Class frmMain
 
     Private Sub btnFilter_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnFilter.Click
         Dim strFilter As String = ""
-        While Not IsNumeric(strFilter) Or strFilter.Contains(".") Or Len(strFilter) = 0 Or Len(strFilter) > 3 Or Not Integer.TryParse(strFilter, Nothing)
+        While Not Integer.TryParse(strFilter, Nothing) Or Len(strFilter) > 3
             strFilter = InputBox("Enter a minimum file length to search for (Must be an integer - 999 max)", "Filter", "0")
         End While
 
